@@ -7,6 +7,7 @@ Imports System.Web.UI.HtmlControls
 Namespace ASP
 Public Class labresult_bloodgroupdetermresultentry_aspx
     Inherits Global.LabResult_BloodGroupDetermResultEntry
+    Implements System.Web.SessionState.IRequiresSessionState
 
     Private Shared __initialized As Boolean
 
