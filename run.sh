@@ -18,7 +18,7 @@ DO $$ BEGIN IF NOT EXISTS (SELECT FROM pg_roles WHERE rolname = 'lab') THEN CREA
 CREATE DATABASE lab OWNER lab;
 SQL
 PGPASSWORD=lab psql -q -h 127.0.0.1 -U lab -d lab -v ON_ERROR_STOP=1 -f db/schema.sql -f stubs/seed.sql
-pkill -f fastcgi-mono-server4 || true
+pkill -f fastcgi-mono-server4 && while pgrep -f fastcgi-mono-server4 >/dev/null; do sleep 0.5; done
 nohup fastcgi-mono-server4 /applications=/:"$ROOT/src" /socket=tcp:127.0.0.1:9000 >/tmp/lab-fastcgi.log 2>&1 &
 cat >/tmp/lab-nginx.conf <<CONF
 pid /tmp/lab-nginx.pid;
@@ -40,6 +40,7 @@ CONF
 nginx -s stop -c /tmp/lab-nginx.conf 2>/dev/null || true; sleep 1
 nginx -c /tmp/lab-nginx.conf
 PAGE="/LabResult/BloodGroupDetermResultEntry.aspx?BmcSlno=B100%26bmcCnt=1%26PdCode=L101%26Pdsubcode=L101"
-for i in $(seq 60); do curl -sf -o /dev/null "http://127.0.0.1:8080/Login.aspx" && break; sleep 1; done
+for i in $(seq 90); do curl -sf -o /dev/null "http://127.0.0.1:8080/Login.aspx" && break; sleep 1; done
+curl -sf -o /dev/null "http://127.0.0.1:8080/Login.aspx"
 echo "Sign in and open the page: http://127.0.0.1:8080/Login.aspx?HoCode=H1&UserCode=U1&UserName=Anita&LbCode=LB1&OutletCode=LB1&ReturnUrl=$PAGE"
 if [ "$1" = test ]; then dotnet test tests; fi
