@@ -6,7 +6,7 @@ set -e
 cd "$(dirname "$0")"
 ROOT=$PWD
 export MONO_IOMAP=all
-command -v fastcgi-mono-server4 nginx pg_ctlcluster >/dev/null 2>&1 || {
+{ command -v fastcgi-mono-server4 && command -v nginx && command -v pg_ctlcluster; } >/dev/null || {
     apt-get update
     DEBIAN_FRONTEND=noninteractive apt-get install -y mono-fastcgi-server4 nginx-light postgresql
 }
