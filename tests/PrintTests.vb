@@ -8,12 +8,6 @@ Public Class PrintTests
     Private Const PrintPath As String = "ResultPrintPreview.aspx?Page=ResultPrint"
     Private Const PreviewPath As String = "ResultPrintPreview.aspx?Page=ResultPreview&PrintStat=N&Mode=P"
 
-    Private Function SavedAndOpen(user As String) As Site
-        Browser.Open(user, "B100")
-        Browser.PostBack("BtnGetFactor", "HidBloodGroup=APOS", "HidRhType=P", "txtBloodGroup=A Positive")
-        Return Browser.PostBack("btnTempSave")
-    End Function
-
     ''' <summary>The sub-procedure codes that the preview lists, with their visits.</summary>
     Private Function Previewed(path As String) As String
         Dim page As String = Browser.Html, url As String = Browser.Url
@@ -25,7 +19,7 @@ Public Class PrintTests
 
     <Fact>
     Public Sub PrintAfterASaveOpensThePreviewOfThisProcedure()
-        SavedAndOpen("U1").PostBack("btnPrint")
+        PickAndSave("U1", "B100").PostBack("btnPrint")
         Assert.Contains("PrintPreview('" & PrintPath & "');", Browser.Html)
         Assert.Equal("L101/1", Previewed(PrintPath))
     End Sub
@@ -44,11 +38,11 @@ Public Class PrintTests
         Assert.Equal("L202/2", Previewed(PreviewPath))
         Browser.Open("U2", "B100").PostBack("btnViewpreResult")
         Assert.Contains("ShowError('Warning','No result found');", Browser.Html)
-        SavedAndOpen("U2")
+        PickAndSave("U2", "B100")
         Site.Sql("UPDATE testresult SET tsc_resulthide = 'Y' WHERE tsc_pdcodesub = 'L101'")
         Browser.PostBack("btnPrint")
         Assert.Contains("ShowError('Warning','Sorry you have no permission to view hidden or blocked results ');", Browser.Html)
-        SavedAndOpen("U1").PostBack("btnPrint")
+        PickAndSave("U1", "B100").PostBack("btnPrint")
         Assert.Equal("L101/1", Previewed(PrintPath))
         Site.Sql("UPDATE testresult SET tsc_printed = 'B' WHERE tsc_pdcodesub = 'L101'")
         Browser.PostBack("btnPrint")

@@ -4,12 +4,6 @@ Imports Xunit
 Public Class SaveTests
     Inherits PageTest
 
-    Private Function PickAndSave(user As String, bill As String, ParamArray changes As String()) As Site
-        Browser.Open(user, bill)
-        Browser.PostBack("BtnGetFactor", "HidBloodGroup=APOS", "HidRhType=P", "txtBloodGroup=A Positive")
-        Return Browser.PostBack("btnTempSave", changes)
-    End Function
-
     <Fact>
     Public Sub ASavedDeterminationIsShownOnReopening()
         Browser.Open("U1", "B100")

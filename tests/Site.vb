@@ -123,4 +123,11 @@ Public MustInherit Class PageTest
     Protected Sub New()
         Site.Reset()
     End Sub
+
+    ''' <summary>Opens the bill as the user, picks A Positive and saves with the changes given.</summary>
+    Protected Function PickAndSave(user As String, bill As String, ParamArray changes As String()) As Site
+        Browser.Open(user, bill)
+        Browser.PostBack("BtnGetFactor", "HidBloodGroup=APOS", "HidRhType=P", "txtBloodGroup=A Positive")
+        Return Browser.PostBack("btnTempSave", changes)
+    End Function
 End Class

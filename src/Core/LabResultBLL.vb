@@ -48,7 +48,6 @@ Namespace Cylaza.Mediware.CAS.Core
             Dim dt As DataTable = Db.Fill("SELECT * FROM bloodgroup WHERE bg_code = @p0", bgCode)
             If dt.Rows.Count > 0 Then
                 Dim row As DataRow = dt.Rows(0)
-                factors.BG_CODE = row("bg_code")
                 factors.bgc_negA = row("bgc_nega")
                 factors.BGC_NEGB = row("bgc_negb")
                 factors.BGC_NEGAB = row("bgc_negab")
@@ -97,13 +96,14 @@ Namespace Cylaza.Mediware.CAS.Core
                 End If
                 Dim values As New List(Of Object)(Reactions(dto))
                 values.AddRange({dto.BillNo, dto.BmcCnt, dto.PdCode, dto.BG_CODE, If(dto.BGC_RHTYPE = ChrW(0), Nothing, CStr(dto.BGC_RHTYPE)),
-                                 dto.Remarks, dto.EntryDone, dto.MultiHospitalCode, dto.OuCode, dto.UserCode, dto.PTC_SLNO})
+                                 dto.Remarks, dto.EntryDone, dto.MultiHospitalCode, dto.OuCode, dto.UserCode})
                 Dim sql As String
                 If String.IsNullOrEmpty(dto.PTC_SLNO) Then
                     sql = "INSERT INTO bloodgroupdeterm (bgc_nega, bgc_negb, bgc_negab, bgc_negd, bgc_ac, bgc_bc, bgc_oc, bgc_sc, bgc_lectin, bgc_antih," &
                         " bmc_slno, bmc_cnt, pd_code, bg_code, bgc_rhtype, bgc_remarks, bgc_done, ho_code, lb_code, us_code)" &
                         " VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p9, @p10, @p11, @p12, @p13, @p14, @p15, @p16, @p17, @p18, @p19) RETURNING ptc_slno"
                 Else
+                    values.Add(dto.PTC_SLNO)
                     sql = "UPDATE bloodgroupdeterm SET bgc_nega = @p0, bgc_negb = @p1, bgc_negab = @p2, bgc_negd = @p3, bgc_ac = @p4, bgc_bc = @p5, bgc_oc = @p6," &
                         " bgc_sc = @p7, bgc_lectin = @p8, bgc_antih = @p9, bg_code = @p13, bgc_rhtype = @p14, bgc_remarks = @p15, bgc_done = @p16, ho_code = @p17," &
                         " lb_code = @p18, us_code = @p19, bgd_saved = now() WHERE ptc_slno = @p20::integer RETURNING ptc_slno"
