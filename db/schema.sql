@@ -51,7 +51,7 @@ CREATE TABLE bill (
     ho_code  varchar(10) NOT NULL REFERENCES hospital,
     pt_no    varchar(15) NOT NULL REFERENCES patient,
     doc_code varchar(10) REFERENCES doctor,
-    bmc_ipop char(1) NOT NULL DEFAULT 'O',
+    bmc_ipop char(1) DEFAULT 'O',
     PRIMARY KEY (bmc_slno, bmc_cnt)
 );
 

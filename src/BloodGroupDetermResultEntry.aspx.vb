@@ -201,7 +201,7 @@ Public Class LabResult_BloodGroupDetermResultEntry
                     Case Else
                         sex = "Other"
                 End Select
-                If Not IsNothing(dslabResult.Rows(0)("BMC_IPOP")) Then
+                If Not IsDBNull(dslabResult.Rows(0)("BMC_IPOP")) Then
                     If dslabResult.Rows(0)("BMC_IPOP").Trim.Length > 0 Then
                         Select Case dslabResult.Rows(0)("BMC_IPOP").Trim
                             Case "I" 'IP
@@ -671,7 +671,7 @@ Public Class LabResult_BloodGroupDetermResultEntry
                     End If
                 End If
             ElseIf bldGroup.ReturnStatus = "C" Then
-                genfun.RunScript(Me, "ShowError('Warning','Cannot save the result, " & bldGroup.ReturnRemark & " is already verified ');", True)
+                genfun.RunScript(Me, "ShowError('Warning','Cannot save the result, " & bldGroup.ReturnRemark.Replace("\", "\\").Replace("'", "\'") & " is already verified ');", True)
             Else
                 genfun.RunScript(Me, "ShowError('Error','Failed to save');", True)
                 Exit Sub

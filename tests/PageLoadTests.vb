@@ -27,6 +27,14 @@ Public Class PageLoadTests
     End Sub
 
     <Fact>
+    Public Sub ABillWithoutAnIpOpFlagStillShowsItsPatient()
+        Site.Sql("UPDATE bill SET bmc_ipop = NULL WHERE bmc_slno = 'B100'")
+        Browser.Open("U1", "B100")
+        Assert.Equal("Mr. John Mathew", Browser.Text("DivPtName"))
+        Assert.DoesNotContain("ShowError('", Browser.Html)
+    End Sub
+
+    <Fact>
     Public Sub WithoutSessionThePageSendsToSignIn()
         Browser.Go(Site.PagePath("B100", "1"))
         Assert.Contains("/Login.aspx?ReturnUrl=", Browser.Url)
