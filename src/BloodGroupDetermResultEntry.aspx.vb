@@ -217,7 +217,7 @@ Public Class LabResult_BloodGroupDetermResultEntry
                 DivPtAge.InnerText = sex & "/" & BmSlno
                 hidSex.Value = IIf(Not IsDBNull(dslabResult.Rows(0)("PTC_SEX")), dslabResult.Rows(0)("PTC_SEX"), "")
                 ' The hidden age fields store a missing part as 0 instead of leaving it blank.
-                hidDayAge.Value = IIf(Not IsDBNull(dslabResult.Rows(0)("PTN_dAYAGE")), dslabResult.Rows(0)("PTN_dAYAGE"), 0)
+                hidDayAge.Value = IIf(Not IsDBNull(dslabResult.Rows(0)("PTN_DAYAGE")), dslabResult.Rows(0)("PTN_DAYAGE"), 0)
                 hidMothAge.Value = IIf(Not IsDBNull(dslabResult.Rows(0)("PTN_MONTHAGE")), dslabResult.Rows(0)("PTN_MONTHAGE"), 0)
                 hidYearAge.Value = IIf(Not IsDBNull(dslabResult.Rows(0)("PTN_YEARAGE")), dslabResult.Rows(0)("PTN_YEARAGE"), 0)
                 DivHospitalClinic.InnerText = IIf(Not IsDBNull(dslabResult.Rows(0)("HospitalName")), dslabResult.Rows(0)("HospitalName").ToString.Trim.Replace("Mes ", "MES "), "")
@@ -306,7 +306,7 @@ Public Class LabResult_BloodGroupDetermResultEntry
                     chkLectin.Checked = False
                 End If
 
-                If dtSample.Rows(0)("bgc_negA") = "P" Then
+                If dtSample.Rows(0)("BGC_NEGA") = "P" Then
                     chkANega.Checked = True
                 Else
                     chkANega.Checked = False
@@ -328,7 +328,7 @@ Public Class LabResult_BloodGroupDetermResultEntry
                     chkDNega.Checked = False
 
                 End If
-                If dtSample.Rows(0)("bGC_OC") = "P" Then
+                If dtSample.Rows(0)("BGC_OC") = "P" Then
                     chkOC.Checked = True
                 Else
                     chkOC.Checked = False
@@ -406,9 +406,9 @@ Public Class LabResult_BloodGroupDetermResultEntry
                     .BGC_NEGAB = "N"
                 End If
                 If chkANega.Checked = True Then
-                    .bgc_negA = "P"
+                    .BGC_NEGA = "P"
                 Else
-                    .bgc_negA = "N"
+                    .BGC_NEGA = "N"
                 End If
                 If chkBnega.Checked = True Then
                     .BGC_NEGB = "P"
@@ -432,9 +432,9 @@ Public Class LabResult_BloodGroupDetermResultEntry
                     .BGC_BC = "N"
                 End If
                 If chkOC.Checked = True Then
-                    .bGC_OC = "P"
+                    .BGC_OC = "P"
                 Else
-                    .bGC_OC = "N"
+                    .BGC_OC = "N"
                 End If
                 If chkSC.Checked = True Then
                     .BGC_SC = "P"
@@ -495,7 +495,7 @@ Public Class LabResult_BloodGroupDetermResultEntry
                     chkLectin.Checked = False
                 End If
 
-                If .bgc_negA = "P" Then
+                If .BGC_NEGA = "P" Then
                     chkANega.Checked = True
                 Else
                     chkANega.Checked = False
@@ -516,7 +516,7 @@ Public Class LabResult_BloodGroupDetermResultEntry
                 Else
                     chkDNega.Checked = False
                 End If
-                If .bGC_OC = "P" Then
+                If .BGC_OC = "P" Then
                     chkOC.Checked = True
                 Else
                     chkOC.Checked = False
@@ -587,9 +587,9 @@ Public Class LabResult_BloodGroupDetermResultEntry
                     .BGC_LECTIN = "N"
                 End If
                 If chkANega.Checked = True Then
-                    .bgc_negA = "P"
+                    .BGC_NEGA = "P"
                 Else
-                    .bgc_negA = "N"
+                    .BGC_NEGA = "N"
                 End If
                 If chkABNega.Checked = True Then
                     .BGC_NEGAB = "P"
@@ -607,9 +607,9 @@ Public Class LabResult_BloodGroupDetermResultEntry
                     .BGC_NEGD = "N"
                 End If
                 If chkOC.Checked = True Then
-                    .bGC_OC = "P"
+                    .BGC_OC = "P"
                 Else
-                    .bGC_OC = "N"
+                    .BGC_OC = "N"
                 End If
                 If chkSC.Checked = True Then
                     .BGC_SC = "P"

@@ -48,13 +48,13 @@ Namespace Cylaza.Mediware.CAS.Core
             Dim dt As DataTable = Db.Fill("SELECT * FROM bloodgroup WHERE bg_code = @p0", bgCode)
             If dt.Rows.Count > 0 Then
                 Dim row As DataRow = dt.Rows(0)
-                factors.bgc_negA = row("bgc_nega")
+                factors.BGC_NEGA = row("bgc_nega")
                 factors.BGC_NEGB = row("bgc_negb")
                 factors.BGC_NEGAB = row("bgc_negab")
                 factors.BGC_NEGD = row("bgc_negd")
                 factors.BGC_AC = row("bgc_ac")
                 factors.BGC_BC = row("bgc_bc")
-                factors.bGC_OC = row("bgc_oc")
+                factors.BGC_OC = row("bgc_oc")
                 factors.BGC_SC = row("bgc_sc")
                 factors.BGC_LECTIN = row("bgc_lectin")
                 factors.BGC_ANTIH = row("bgc_antih")
@@ -63,7 +63,7 @@ Namespace Cylaza.Mediware.CAS.Core
         End Function
 
         Private Shared Function Reactions(dto As BloodGroupDeterminationDTO) As Object()
-            Return {dto.bgc_negA, dto.BGC_NEGB, dto.BGC_NEGAB, dto.BGC_NEGD, dto.BGC_AC, dto.BGC_BC, dto.bGC_OC, dto.BGC_SC, dto.BGC_LECTIN, dto.BGC_ANTIH}
+            Return {dto.BGC_NEGA, dto.BGC_NEGB, dto.BGC_NEGAB, dto.BGC_NEGD, dto.BGC_AC, dto.BGC_BC, dto.BGC_OC, dto.BGC_SC, dto.BGC_LECTIN, dto.BGC_ANTIH}
         End Function
 
         ''' <summary>The blood groups whose stored pattern matches the ten reactions.</summary>

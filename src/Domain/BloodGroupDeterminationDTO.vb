@@ -8,11 +8,11 @@ Namespace Cylaza.Mediware.CAS.Domain
         Public Property BGC_ANTIH As String
         Public Property BGC_BC As String
         Public Property BGC_LECTIN As String
-        Public Property bgc_negA As String
+        Public Property BGC_NEGA As String
         Public Property BGC_NEGAB As String
         Public Property BGC_NEGB As String
         Public Property BGC_NEGD As String
-        Public Property bGC_OC As String
+        Public Property BGC_OC As String
         Public Property BGC_SC As String
         Public Property BG_CODE As String
         Public Property BGC_RHTYPE As Char
