@@ -132,7 +132,7 @@ Public Class LabResult_BloodGroupDetermResultEntry
             Dim BmcSlno As String
             Dim bmcCnt As String
             Dim strCond As String
-            Dim procdone As String
+            Dim pdCode As String
             Dim sex As String
             Dim dslabResult As DataTable
             Dim dtResult As New DataTable
@@ -140,14 +140,14 @@ Public Class LabResult_BloodGroupDetermResultEntry
             Dim _Result As New DataTable
             Dim _LabResultBll As LabResultBLL
             Dim _StokUnit As String
-            Dim BmSlno As String
-            Dim Bnumber As String
+            Dim ageText As String
+            Dim patientName As String
             Dim pdsubcode As String
             _LabResultBll = New LabResultBLL
             BmcSlno = Request("BmcSlno")
             bmcCnt = Request("bmcCnt")
             _StokUnit = Session("OutletCode").ToString.Trim
-            procdone = Request("PdCode")
+            pdCode = Request("PdCode")
             HidBmcSlno.Value = BmcSlno
             HidBmcCnt.Value = bmcCnt
             pdsubcode = Request("Pdsubcode")
@@ -156,34 +156,34 @@ Public Class LabResult_BloodGroupDetermResultEntry
             ' condition is appended to.
             strCond = strCond & "AND  testresult.TSC_PDCODESUB = '" & pdsubcode.Trim.Replace("'", "''") & "'"
             dslabResult = New DataTable
-            BmSlno = ""
-            Bnumber = ""
-            dslabResult = _LabResultBll.GetNormalValueResult(BmcSlno, "", _StokUnit, Session("HoCode"), procdone, bmcCnt, "", strCond)
+            ageText = ""
+            patientName = ""
+            dslabResult = _LabResultBll.GetNormalValueResult(BmcSlno, "", _StokUnit, Session("HoCode"), pdCode, bmcCnt, "", strCond)
             If dslabResult.Rows.Count > 0 Then
                 HidPD_CODE.Value = IIf(IsDBNull(dslabResult.Rows(0)("TSC_PDCODESUB")) = True, "", dslabResult.Rows(0)("TSC_PDCODESUB"))
 
                 DivBillNo.InnerText = IIf(IsDBNull(dslabResult.Rows(0)("BM_NO")) = True, "", dslabResult.Rows(0)("BM_NO"))
                 ' Alias and name are joined with ". ". An alias already ending in a dot would give
                 ' "..", which is collapsed to one dot.
-                Bnumber = Replace(IIf(IsDBNull(dslabResult.Rows(0)("Sac_Alias")) = True, "", dslabResult.Rows(0)("Sac_Alias")) & ". " & IIf(IsDBNull(dslabResult.Rows(0)("PTC_NAME")) = True, "", dslabResult.Rows(0)("PTC_NAME")), "..", ".")
+                patientName = Replace(IIf(IsDBNull(dslabResult.Rows(0)("Sac_Alias")) = True, "", dslabResult.Rows(0)("Sac_Alias")) & ". " & IIf(IsDBNull(dslabResult.Rows(0)("PTC_NAME")) = True, "", dslabResult.Rows(0)("PTC_NAME")), "..", ".")
 
                 ' The age text is built from nonzero parts only, so 5 years, 3 months and 0 days
                 ' gives "5Y 3M ". Null or zero parts are left out, and an age of all zeros shows
                 ' nothing after the "/".
                 If Not IsDBNull(dslabResult.Rows(0)("PTN_YEARAGE")) Then
                     If dslabResult.Rows(0)("PTN_YEARAGE") > 0 Then
-                        BmSlno = BmSlno + dslabResult.Rows(0)("PTN_YEARAGE").ToString & "Y "
+                        ageText = ageText + dslabResult.Rows(0)("PTN_YEARAGE").ToString & "Y "
                     End If
                 End If
 
                 If Not IsDBNull(dslabResult.Rows(0)("PTN_MONTHAGE")) Then
                     If dslabResult.Rows(0)("PTN_MONTHAGE") > 0 Then
-                        BmSlno = BmSlno + dslabResult.Rows(0)("PTN_MONTHAGE").ToString & "M "
+                        ageText = ageText + dslabResult.Rows(0)("PTN_MONTHAGE").ToString & "M "
                     End If
                 End If
                 If Not IsDBNull(dslabResult.Rows(0)("PTN_DAYAGE")) Then
                     If dslabResult.Rows(0)("PTN_DAYAGE") > 0 Then
-                        BmSlno = BmSlno + dslabResult.Rows(0)("PTN_DAYAGE").ToString & "D"
+                        ageText = ageText + dslabResult.Rows(0)("PTN_DAYAGE").ToString & "D"
                     End If
                 End If
                 DivDoctor.InnerText = IIf(Not IsDBNull(dslabResult.Rows(0)("DOC_NAME")), dslabResult.Rows(0)("DOC_NAME"), "")
@@ -213,8 +213,8 @@ Public Class LabResult_BloodGroupDetermResultEntry
                         End Select
                     End If
                 End If
-                DivPtName.InnerText = Bnumber
-                DivPtAge.InnerText = sex & "/" & BmSlno
+                DivPtName.InnerText = patientName
+                DivPtAge.InnerText = sex & "/" & ageText
                 hidSex.Value = IIf(Not IsDBNull(dslabResult.Rows(0)("PTC_SEX")), dslabResult.Rows(0)("PTC_SEX"), "")
                 ' The hidden age fields store a missing part as 0 instead of leaving it blank.
                 hidDayAge.Value = IIf(Not IsDBNull(dslabResult.Rows(0)("PTN_DAYAGE")), dslabResult.Rows(0)("PTN_DAYAGE"), 0)
