@@ -96,14 +96,12 @@ Public Class LabResult_BloodGroupDetermResultEntry
     Private Sub LoadRights()
         Dim _LabResultBll As LabResultBLL
         Dim _Menu As New MenuBLL
-        Dim dt As New DataTable
+        Dim dt As DataTable
         dt = _Menu.GetUserMenuData(Session("HoCode"), Session("UserCode"), Session("UserName"), "LR", "S", "")
         Me.ViewState("Rights") = dt
-        Dim _LabParam As New LABParameterSettingDTO
+        Dim _LabParam As LABParameterSettingDTO
         Dim WorklistRqrd As Char
         Dim ScRequired As Char
-        Dim sb As New StringBuilder
-        Dim mhiCode As String = ""
         _LabResultBll = New LabResultBLL
         _LabParam = _LabResultBll.GetLabParameter(Session("HoCode"), Session("LbCode"))
         WorklistRqrd = _LabParam.WorkListRequired
@@ -135,9 +133,7 @@ Public Class LabResult_BloodGroupDetermResultEntry
             Dim pdCode As String
             Dim sex As String
             Dim dslabResult As DataTable
-            Dim dtResult As New DataTable
             Dim dtSample As DataTable
-            Dim _Result As New DataTable
             Dim _LabResultBll As LabResultBLL
             Dim _StokUnit As String
             Dim ageText As String
@@ -151,11 +147,9 @@ Public Class LabResult_BloodGroupDetermResultEntry
             HidBmcSlno.Value = BmcSlno
             HidBmcCnt.Value = bmcCnt
             pdsubcode = Request("Pdsubcode")
-            strCond = ""
             ' Single quotes are doubled so the value stays inside the SQL string literal that this
             ' condition is appended to.
-            strCond = strCond & "AND  testresult.TSC_PDCODESUB = '" & pdsubcode.Trim.Replace("'", "''") & "'"
-            dslabResult = New DataTable
+            strCond = "AND  testresult.TSC_PDCODESUB = '" & pdsubcode.Trim.Replace("'", "''") & "'"
             ageText = ""
             patientName = ""
             dslabResult = _LabResultBll.GetNormalValueResult(BmcSlno, "", _StokUnit, Session("HoCode"), pdCode, bmcCnt, "", strCond)
@@ -357,7 +351,6 @@ Public Class LabResult_BloodGroupDetermResultEntry
             End If
 
             Dim cnt As Integer = 0
-            cnt = 0
             ' This reads the rights table that LoadRights stored in ViewState, so LoadRights must
             ' run before this method. Later postbacks use the same stored copy.
             cnt = CType(Me.ViewState("Rights"), DataTable).Select("CMENU_UNIQUEID='ALLOW_LABTECH_CHANGE'").Count
@@ -368,7 +361,6 @@ Public Class LabResult_BloodGroupDetermResultEntry
             Else
                 txtDoneBy.Disabled = True
             End If
-            cnt = 0
             cnt = CType(Me.ViewState("Rights"), DataTable).Select("CMENU_UNIQUEID='PROVI_RESULTMARK_INENTRY'").Count
             If cnt > 0 Then
                 ' Provisional marking needs the PROVI_RESULTMARK_INENTRY right.
@@ -376,7 +368,6 @@ Public Class LabResult_BloodGroupDetermResultEntry
             Else
                 chkproresult.Enabled = False
             End If
-            cnt = 0
 
             ' A hidden result disables printing for users without the right to view hidden
             ' results, even when a saved entry has just enabled it.
@@ -396,7 +387,6 @@ Public Class LabResult_BloodGroupDetermResultEntry
     Private Sub BloodGroupDetermination()
         Try
             Dim _LabResultBll As LabResultBLL
-            Dim DstNo As DataTable
             _LabResultBll = New LabResultBLL
             Dim _bgd As New BloodGroupDeterminationDTO
             With _bgd
@@ -453,7 +443,7 @@ Public Class LabResult_BloodGroupDetermResultEntry
                 End If
             End With
 
-            DstNo = _LabResultBll.GetBloodGroupBasedOnValue(_bgd)
+            _LabResultBll.GetBloodGroupBasedOnValue(_bgd)
         Catch ex As Exception
             Dim _genFn As New GenFunction
             _genFn.RunScript(Me, "ShowError('Error','Failed to load blood group ');", True)
@@ -467,7 +457,6 @@ Public Class LabResult_BloodGroupDetermResultEntry
         Dim genfn As GenFunction
         Try
             _LabResultBll = New LabResultBLL
-            bldGroup = New BloodGroupDeterminationDTO
             ' Every reaction checkbox is replaced with the selected group's factor pattern,
             ' discarding ticks made by hand. "P" ticks a box and any other value clears it.
             bldGroup = _LabResultBll.GetBloodGroupFactors(HidBloodGroup.Value.Trim)
@@ -650,7 +639,6 @@ Public Class LabResult_BloodGroupDetermResultEntry
                 ' The key returned by the save is kept so that later saves from this page send it.
                 hidPTC_SLNO.Value = bldGroup.PTC_SLNO.Trim
                 Dim ds As DataTable
-                ds = New DataTable
                 ' This check covers every A or B report-type result on the bill, not only this
                 ' procedure. One hidden result anywhere on the bill disables printing for users
                 ' without the hidden-result right. When no rows come back, the print button is
@@ -658,7 +646,6 @@ Public Class LabResult_BloodGroupDetermResultEntry
                 ds = _LabResultBll.GetResultVerification("", System.Web.HttpContext.Current.Session("lbCode"), " and TESTRESULT.PDC_TESTREPTYPE in ('A','B') ", System.Web.HttpContext.Current.Session("HoCode"), Request("BmcSlno"), "", False, False, False, "")
                 If ds.Rows.Count > 0 Then
                     Dim cnt As Integer = 0
-                    cnt = 0
                     cnt = CType(Me.ViewState("Rights"), DataTable).Select("CMENU_UNIQUEID='ALLOW_TO_VIEW_HIDDEN_RESU'").Count
                     If ds.Select("tsc_resulthide='Y'").Count > 0 Then
                         If cnt > 0 Then
@@ -693,13 +680,12 @@ Public Class LabResult_BloodGroupDetermResultEntry
         Try
             Dim dtPrint As New DataTable
             Dim _LabresultBll As New LabResultBLL
-            Dim dsPrint As New DataTable
+            Dim dsPrint As DataTable
             ' The print is limited to this procedure code and visit count. Both values have their
             ' single quotes doubled for the SQL literal.
             dsPrint = _LabresultBll.GetResultVerification("", System.Web.HttpContext.Current.Session("lbCode"), " and TESTRESULT.PDC_TESTREPTYPE in ('A','B') and TESTRESULT.TSC_PDCODESUB='" & HidPD_CODE.Value.Trim.Replace("'", "''") & "'  and testresult.BMC_CNT='" & Replace(Request("bmcCnt"), "'", "''") & "' ", System.Web.HttpContext.Current.Session("HoCode"), Request("BmcSlno"), "", False, False, False, "")
             If dsPrint.Rows.Count > 0 Then
                 Dim cnt As Integer = 0
-                cnt = 0
                 cnt = CType(Me.ViewState("Rights"), DataTable).Select("CMENU_UNIQUEID='ALLOW_TO_VIEW_HIDDEN_RESU'").Count
                 Dim row As DataRow
                 dtPrint.Columns.Add("BmcSlno")
@@ -769,7 +755,6 @@ Public Class LabResult_BloodGroupDetermResultEntry
         Dim _genfun As New GenFunction
         Try
             Dim bmSlno As String = Request("BmcSlno")
-            Dim tbl As New Table
             Dim _menu As New MenuBLL
 
             Dim dt As DataTable
@@ -787,7 +772,7 @@ Public Class LabResult_BloodGroupDetermResultEntry
             dtPrint.Columns.Add("REPTYPE")
             dtPrint.Columns.Add("PGCODE")
             dtPrint.Columns.Add("SMC_SLNO")
-            Dim dtprevResult As New DataTable
+            Dim dtprevResult As DataTable
             Dim _LabResultBll As New LabResultBLL
             dtprevResult = _LabResultBll.GetSelectedResultForTempPrint(bmSlno)
             Dim row As DataRow
