@@ -2,7 +2,6 @@ Imports System
 Imports System.Collections.Generic
 Imports System.Data
 Imports System.Linq
-Imports System.Text
 Imports System.Web
 Imports System.Web.UI
 Imports System.Web.UI.WebControls
